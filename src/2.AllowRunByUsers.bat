@@ -1,0 +1,1 @@
+icacls "%windir%\System32\Tasks\reset_print_spooler" /grant Users:RX
