@@ -8,8 +8,8 @@ Public Class Form1
         Dim sFileName As String = ""
         Dim sContent As String = ""
 
-        ' Any exception skips the remaining steps; the label keeps only the messages already
-        ' added.
+        ' Any exception skips the remaining steps; the label keeps the messages already added
+        ' and then shows the error.
         Try
             lblStatus.Text = ""
 
@@ -36,13 +36,15 @@ Public Class Form1
                 lblStatus.Text = lblStatus.Text & "Created BAT File on Desktop." & Constants.vbCrLf
                 lblStatus.Text = lblStatus.Text & Constants.vbCrLf
                 lblStatus.Text = lblStatus.Text & Constants.vbCrLf
+                lblStatus.Text = lblStatus.Text & "Look for 'Reset Print Spooler' on the Desktop" & Constants.vbCrLf
+            Else
+                lblStatus.Text = lblStatus.Text & "Could not create BAT File on Desktop." & Constants.vbCrLf
             End If
-            lblStatus.Text = lblStatus.Text & "Look for 'Reset Print Spooler' on the Desktop" & Constants.vbCrLf
             lblStatus.Text = lblStatus.Text & Constants.vbCrLf
             lblStatus.Text = lblStatus.Text & "You may close this application" & Constants.vbCrLf
 
         Catch ex As Exception
-
+            lblStatus.Text = lblStatus.Text & "Setup failed: " & ex.Message & Constants.vbCrLf
         End Try
 
     End Sub

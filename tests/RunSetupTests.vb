@@ -46,10 +46,10 @@ Public Class RunSetupTests
     End Sub
 
     <Fact>
-    Public Sub MissingScriptSkipsTheRemainingSteps()
+    Public Sub MissingScriptSkipsTheRemainingStepsAndShowsTheFailure()
         NewDrive()
         File.Delete("C:/Zaldatia/ResetPrintSpooler/2.AllowRunByUsers.bat")
-        Assert.Equal("Created the Scheduled Task." & vbCrLf & vbCrLf, ClickRun())
+        Assert.StartsWith("Created the Scheduled Task." & vbCrLf & vbCrLf & "Setup failed: ", ClickRun())
         Assert.False(File.Exists(Desktop))
     End Sub
 
