@@ -1,7 +1,7 @@
 Public Class RunSetupTests
 
     Private Shared ReadOnly Top As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../.."))
-    Private Const Desktop As String = "C:/Users/Public/Desktop/Reset Print Spooler.bat"
+    Private Const DesktopFile As String = "C:/Users/Public/Desktop/Reset Print Spooler.bat"
 
     ' Lays out the stand-in drive C: in a new folder and makes it the current one.
     Private Shared Sub NewDrive()
@@ -33,7 +33,7 @@ Public Class RunSetupTests
         Assert.Equal("Created the Scheduled Task." & vbCrLf & vbCrLf & "Allowed User to Run Task." & vbCrLf & vbCrLf &
                      "Created BAT File on Desktop." & vbCrLf & vbCrLf & vbCrLf &
                      "Look for 'Reset Print Spooler' on the Desktop" & vbCrLf & vbCrLf & "You may close this application" & vbCrLf, status)
-        Assert.Equal("schtasks /run /tn reset_print_spooler" & vbCrLf, File.ReadAllText(Desktop))
+        Assert.Equal("schtasks /run /tn reset_print_spooler" & vbCrLf, File.ReadAllText(DesktopFile))
         Dim log As String() = {}
         For i As Integer = 1 To 50
             If File.Exists("setup.log") Then log = File.ReadAllLines("setup.log")
@@ -50,7 +50,7 @@ Public Class RunSetupTests
         NewDrive()
         File.Delete("C:/Zaldatia/ResetPrintSpooler/2.AllowRunByUsers.bat")
         Assert.StartsWith("Created the Scheduled Task." & vbCrLf & vbCrLf & "Setup failed: ", ClickRun())
-        Assert.False(File.Exists(Desktop))
+        Assert.False(File.Exists(DesktopFile))
     End Sub
 
     <Fact>
